@@ -18,7 +18,7 @@ Public Class Form1
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         'Erhält ein vorhandenes Programm und übergebt die referenz an Variable
-        oInventorApp = System.Runtime.InteropServices.Marshal.GetActiveObject("Inventor.Application")
+        oInventorApp = InventorHolen()
 
         'For Programm Events
         'Setzt einen Event an der Apllication 
@@ -26,6 +26,18 @@ Public Class Form1
 
 
     End Sub
+
+    ''' <summary>
+    ''' Attaches to the running Inventor. Where GetActiveObject is not implemented (Mono), CreateObject
+    ''' makes the class registered under the ProgId instead.
+    ''' </summary>
+    Private Function InventorHolen() As inventor.Application
+        Try
+            Return System.Runtime.InteropServices.Marshal.GetActiveObject("Inventor.Application")
+        Catch ex As NotImplementedException
+            Return CreateObject("Inventor.Application")
+        End Try
+    End Function
 
     Private Sub beendenbt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles beendenbt.Click
         'Schließt das Programm
@@ -38,7 +50,7 @@ Public Class Form1
     ''' </summary>
     Private Sub ivsteuernbt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ivsteuernbt.Click
         'Holt das aktive Programm
-        oInventorApp = System.Runtime.InteropServices.Marshal.GetActiveObject("Inventor.Application")
+        oInventorApp = InventorHolen()
 
         'Übergibt das Aktive Dokument an Variable vom Typ PartDokument 
         oIVPart = oInventorApp.ActiveDocument
@@ -234,7 +246,7 @@ Public Class Form1
         countGroup = 0
 
         oIVDoc = oInventorApp.ActiveDocument
-        proplistview.Groups.Clear()
+        proplistview.Items.Clear() : proplistview.Groups.Clear()
 
 
         'If aktivDokumment Is Close
@@ -491,7 +503,7 @@ Public Class Form1
 
                 'Bemaßung erzeugen
                 'Als 2. und 3. Parameter werden die Geometry-Intents für Start und Ende angegeben
-                oDimension = oBem.AddLinear(oBemPoStart, oBemGeoIntentSTP, oBemGeoIntentENP, Inventor.DimensionTypeEnum.kVerticalDimensionType, True)
+                oDimension = oBem.AddLinear(oBemPoStart, oBemGeoIntentSTP, oBemGeoIntentENP, oDimType, True)
 
             End If
         End If
@@ -517,7 +529,9 @@ Public Class Form1
 
 
         'Wenn aktuell ausgeklappt...
-        oIVBoom.oStructuredBOMView.Export("C:\temp\BOM-StructuredAllLevels.xls", FileFormatEnum.kMicrosoftExcelFormat)
+        oBom.StructuredViewEnabled = True
+        oStrBom = oBom.BOMViews.Item("Structured")
+        oStrBom.Export("C:\temp\BOM-StructuredAllLevels.xls", FileFormatEnum.kMicrosoftExcelFormat)
 
         'Wenn aktuell eingeklappt...
         oBom.PartsOnlyViewEnabled = True
@@ -530,7 +544,7 @@ Public Class Form1
             As Inventor.Document, ByVal FullDocumentName As String, _
             ByVal BeforeOrAfter As Inventor.EventTimingEnum, _
             ByVal Context As Inventor.NameValueMap, ByRef HandlingCode _
-            As Inventor.HandlingCodeEnum)
+            As Inventor.HandlingCodeEnum) Handles IVEvent.OnOpenDocument
 
         ' Show the context key/value pairs.
         For X As Long = 1 To Context.Count
