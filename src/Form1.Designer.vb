@@ -30,6 +30,7 @@ Partial Class Form1
         Me.HilfeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.TabPage3 = New System.Windows.Forms.TabPage()
         Me.ivsteuernbt = New System.Windows.Forms.Button()
+        Me.Button1 = New System.Windows.Forms.Button()
         Me.TabPage2 = New System.Windows.Forms.TabPage()
         Me.bt_bemerzeugen = New System.Windows.Forms.Button()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
@@ -110,6 +111,7 @@ Partial Class Form1
         'TabPage3
         '
         Me.TabPage3.Controls.Add(Me.ivsteuernbt)
+        Me.TabPage3.Controls.Add(Me.Button1)
         Me.TabPage3.Location = New System.Drawing.Point(4, 22)
         Me.TabPage3.Name = "TabPage3"
         Me.TabPage3.Padding = New System.Windows.Forms.Padding(3)
@@ -126,6 +128,15 @@ Partial Class Form1
         Me.ivsteuernbt.TabIndex = 0
         Me.ivsteuernbt.Text = "Bauteil schließen"
         Me.ivsteuernbt.UseVisualStyleBackColor = True
+        '
+        'Button1
+        '
+        Me.Button1.Location = New System.Drawing.Point(22, 51)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Size = New System.Drawing.Size(178, 25)
+        Me.Button1.TabIndex = 1
+        Me.Button1.Text = "Stückliste exportieren"
+        Me.Button1.UseVisualStyleBackColor = True
         '
         'TabPage2
         '
@@ -375,6 +386,7 @@ Partial Class Form1
     Friend WithEvents HilfeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
     Friend WithEvents ivsteuernbt As System.Windows.Forms.Button
+    Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
     Friend WithEvents bt_bemerzeugen As System.Windows.Forms.Button
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
