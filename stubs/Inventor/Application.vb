@@ -124,10 +124,18 @@ Friend Class InventorWindow
         ClientSize = New System.Drawing.Size(400, 100)
         Dim openButton As New System.Windows.Forms.Button With {.Text = "Öffnen", .Location = New System.Drawing.Point(10, 40)}
         Dim saveButton As New System.Windows.Forms.Button With {.Text = "Speichern", .Location = New System.Drawing.Point(100, 40)}
-        AddHandler openButton.Click, Sub() Call New Application().Documents.Open(PathBox.Text, True)
+        AddHandler openButton.Click, AddressOf OpenPath
         AddHandler saveButton.Click, Sub() Call New Application().ActiveDocument?.Save()
         Controls.AddRange({PathBox, openButton, saveButton, ActiveLabel})
         ShowActive()
+    End Sub
+
+    Private Sub OpenPath()
+        Try
+            Call New Application().Documents.Open(PathBox.Text, True)
+        Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message, Text)
+        End Try
     End Sub
 
     Friend Sub ShowActive()
