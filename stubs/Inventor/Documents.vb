@@ -74,33 +74,17 @@ Public Class AssemblyDocument
 End Class
 
 Public Class PropertySet
-    Implements IEnumerable(Of [Property])
-    Private ReadOnly El As XElement
+    Inherits ItemList(Of [Property])
 
     Friend Sub New(ByVal el As XElement)
-        Me.El = el
+        MyBase.New(el.Elements("property").Select(Function(e) New [Property](e)))
+        Name = el.@name
+        DisplayName = el.@displayname
     End Sub
 
     ''' <summary>The internal name, e.g. "Inventor User Defined Properties".</summary>
     Public ReadOnly Property Name As String
-        Get
-            Return El.@name
-        End Get
-    End Property
-
     Public ReadOnly Property DisplayName As String
-        Get
-            Return El.@displayname
-        End Get
-    End Property
-
-    Public Function GetEnumerator() As IEnumerator(Of [Property]) Implements IEnumerable(Of [Property]).GetEnumerator
-        Return El.Elements("property").Select(Function(e) New [Property](e)).GetEnumerator()
-    End Function
-
-    Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
-        Return GetEnumerator()
-    End Function
 End Class
 
 Public Class [Property]
