@@ -69,12 +69,13 @@ Public MustInherit Class FormTest
 
     ''' <summary>Clicks a button of Form1 on its selected tab page, answering its boxes.</summary>
     Protected Function Click(ByVal button As String, Optional ByVal answer As DialogResult = DialogResult.OK) As List(Of String)
-        Dim page As Control = Ctl(Of Button)(button)
+        Dim target = Ctl(Of Button)(button)
+        Dim page As Control = target
         Do Until page Is Nothing OrElse TypeOf page Is TabPage
             page = page.Parent
         Loop
         If page IsNot Nothing Then Ctl(Of TabControl)("TabControl1").SelectedTab = page
-        Return Answering(answer, AddressOf Ctl(Of Button)(button).PerformClick)
+        Return Answering(answer, AddressOf target.PerformClick)
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
