@@ -79,6 +79,7 @@ Public MustInherit Class FormTest
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        IO.Directory.Delete(Folder, True)
         ' The session outlives the form and keeps its event handler: untick so it does nothing more.
         If Form.IsDisposed Then Return
         Ctl(Of CheckBox)("cbzeichnungaktualisieren").Checked = False
