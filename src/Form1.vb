@@ -121,6 +121,11 @@ Public Class Form1
         oIVDoc.Save()
         oIVDoc.Close()
 
+        'Eigenschaft fehlt oder hat keinen Zahlenwert
+        If bauteilbreite = "" Then
+            MessageBox.Show("Das Bauteil hat keine Eigenschaft """ & ivparnametb.Text & """ mit Zahlenwert.", "Fehler", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
 
         ' Aus Spalte bauteilbreite Maßstab bilden 
         Maßstab = (CType(bauteilbreite, Double)) / (breiteansichttb.Text)

@@ -56,6 +56,9 @@ Public Class ScaleTests
         Assert.Equal("1:5", Ctl(Of TextBox)("massstabtb").Text)
         Assert.Equal(Path("platte.idw"), Session.ActiveDocument.FullFileName)
         Assert.True(IO.File.ReadAllText(Path("platte.ipt")).StartsWith("<?xml"), "the part was saved")
+        Ctl(Of TextBox)("ivparnametb").Text = "laenge"
+        Assert.Equal({"Das Bauteil hat keine Eigenschaft ""laenge"" mit Zahlenwert."}, Click("masstabaendernbt"))
+        Assert.Equal("1:5", Ctl(Of TextBox)("massstabtb").Text)
     End Sub
 
     <Fact>
