@@ -40,7 +40,7 @@ Partial Class Form1
         Me.breiteansichttb = New System.Windows.Forms.TextBox()
         Me.massstabtb = New System.Windows.Forms.TextBox()
         Me.ivparnametb = New System.Windows.Forms.TextBox()
-        Me.masstabaendernbt = New System.Windows.Forms.Button()
+        Me.massstabberechnenbt = New System.Windows.Forms.Button()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
@@ -169,7 +169,7 @@ Partial Class Form1
         Me.GroupBox1.Controls.Add(Me.breiteansichttb)
         Me.GroupBox1.Controls.Add(Me.massstabtb)
         Me.GroupBox1.Controls.Add(Me.ivparnametb)
-        Me.GroupBox1.Controls.Add(Me.masstabaendernbt)
+        Me.GroupBox1.Controls.Add(Me.massstabberechnenbt)
         Me.GroupBox1.Controls.Add(Me.Label2)
         Me.GroupBox1.Controls.Add(Me.Label3)
         Me.GroupBox1.Controls.Add(Me.Label1)
@@ -236,15 +236,15 @@ Partial Class Form1
         Me.ivparnametb.TabIndex = 9
         Me.ivparnametb.Text = "breite"
         '
-        'masstabaendernbt
+        'massstabberechnenbt
         '
-        Me.masstabaendernbt.AutoSize = True
-        Me.masstabaendernbt.Location = New System.Drawing.Point(21, 156)
-        Me.masstabaendernbt.Name = "masstabaendernbt"
-        Me.masstabaendernbt.Size = New System.Drawing.Size(220, 23)
-        Me.masstabaendernbt.TabIndex = 5
-        Me.masstabaendernbt.Text = "Maßstab aus IV Prop neu berechnen"
-        Me.masstabaendernbt.UseVisualStyleBackColor = True
+        Me.massstabberechnenbt.AutoSize = True
+        Me.massstabberechnenbt.Location = New System.Drawing.Point(21, 156)
+        Me.massstabberechnenbt.Name = "massstabberechnenbt"
+        Me.massstabberechnenbt.Size = New System.Drawing.Size(220, 23)
+        Me.massstabberechnenbt.TabIndex = 5
+        Me.massstabberechnenbt.Text = "Maßstab aus IV Prop neu berechnen"
+        Me.massstabberechnenbt.UseVisualStyleBackColor = True
         '
         'Label2
         '
@@ -396,7 +396,7 @@ Partial Class Form1
     Friend WithEvents breiteansichttb As System.Windows.Forms.TextBox
     Friend WithEvents massstabtb As System.Windows.Forms.TextBox
     Friend WithEvents ivparnametb As System.Windows.Forms.TextBox
-    Friend WithEvents masstabaendernbt As System.Windows.Forms.Button
+    Friend WithEvents massstabberechnenbt As System.Windows.Forms.Button
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label

@@ -60,10 +60,10 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' This is the handler behind zeichnungaendernbt. It applies massstabtb.Text as it stands to
-    ''' the views of the active sheet only. Other sheets keep their scale.
+    ''' Applies massstabtb.Text as it stands to the views of the active sheet only. Other sheets
+    ''' keep their scale.
     ''' </summary>
-    Private Sub massstabaendernbt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles zeichnungaendernbt.Click
+    Private Sub zeichnungaendernbt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles zeichnungaendernbt.Click
         'Holt Aktive Zeichnung 
         oIVDraw = oInventorApp.ActiveDocument
 
@@ -87,11 +87,10 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' This is the handler behind masstabaendernbt. The active drawing's referenced part must be
-    ''' opened, read and closed in that order, because oIVPropread always reads whatever document is
-    ''' active.
+    ''' The active drawing's referenced part must be opened, read and closed in that order, because
+    ''' oIVPropread always reads whatever document is active.
     ''' </summary>
-    Private Sub massstabberechnenbt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles masstabaendernbt.Click
+    Private Sub massstabberechnenbt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles massstabberechnenbt.Click
         '--------------------
         'Maßstabsaänderung überprüfen
         Dim Maßstab, DetailMasstab As Double
@@ -308,7 +307,7 @@ Public Class Form1
     ''' Centres the text of linear and angular general dimensions on the active sheet only. Other
     ''' dimension types are left as they are.
     ''' </summary>
-    Private Sub bt__Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_bemzentrieren.Click
+    Private Sub bt_bemzentrieren_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_bemzentrieren.Click
         oIVDraw = oInventorApp.ActiveDocument
 
         Dim oDrawSheet As Inventor.Sheet
@@ -566,10 +565,10 @@ Public Class Form1
 
                     If cbzeichnungaktualisieren.Checked = True Then
                         'Maßstab aus der iProperty neu berechnen
-                        massstabberechnenbt_Click(masstabaendernbt, EventArgs.Empty)
+                        massstabberechnenbt_Click(massstabberechnenbt, EventArgs.Empty)
 
                         'Maßstab der Zeichnung ändern
-                        massstabaendernbt_Click(zeichnungaendernbt, EventArgs.Empty)
+                        zeichnungaendernbt_Click(zeichnungaendernbt, EventArgs.Empty)
                     End If
 
                 End If

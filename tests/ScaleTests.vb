@@ -52,12 +52,12 @@ Public Class ScaleTests
     Public Sub MassstabBerechnen_DividesThePartsWidthByTheViewsAndClosesThePart()
         Open("platte.idw")
         Ctl(Of TextBox)("massstabtb").Text = ""
-        Click("masstabaendernbt")
+        Click("massstabberechnenbt")
         Assert.Equal("1:5", Ctl(Of TextBox)("massstabtb").Text)
         Assert.Equal(Path("platte.idw"), Session.ActiveDocument.FullFileName)
         Assert.True(IO.File.ReadAllText(Path("platte.ipt")).StartsWith("<?xml"), "the part was saved")
         Ctl(Of TextBox)("ivparnametb").Text = "laenge"
-        Assert.Equal({"Das Bauteil hat keine Eigenschaft ""laenge"" mit Zahlenwert."}, Click("masstabaendernbt"))
+        Assert.Equal({"Das Bauteil hat keine Eigenschaft ""laenge"" mit Zahlenwert."}, Click("massstabberechnenbt"))
         Assert.Equal("1:5", Ctl(Of TextBox)("massstabtb").Text)
     End Sub
 
@@ -65,10 +65,10 @@ Public Class ScaleTests
     Public Sub MassstabBerechnen_FloorsOnlyWhenAbrundenIsTicked()
         Open("platte.idw")
         Ctl(Of TextBox)("breiteansichttb").Text = "150"
-        Click("masstabaendernbt")
+        Click("massstabberechnenbt")
         Assert.Equal("1:4,66666666666667", Ctl(Of TextBox)("massstabtb").Text)
         Ctl(Of CheckBox)("massstabrundencb").Checked = True
-        Click("masstabaendernbt")
+        Click("massstabberechnenbt")
         Assert.Equal("1:4", Ctl(Of TextBox)("massstabtb").Text)
     End Sub
 
