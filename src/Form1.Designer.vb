@@ -30,7 +30,7 @@ Partial Class Form1
         Me.HilfeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.TabPage3 = New System.Windows.Forms.TabPage()
         Me.ivsteuernbt = New System.Windows.Forms.Button()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.stuecklisteexportierenbt = New System.Windows.Forms.Button()
         Me.TabPage2 = New System.Windows.Forms.TabPage()
         Me.bt_bemerzeugen = New System.Windows.Forms.Button()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
@@ -111,7 +111,7 @@ Partial Class Form1
         'TabPage3
         '
         Me.TabPage3.Controls.Add(Me.ivsteuernbt)
-        Me.TabPage3.Controls.Add(Me.Button1)
+        Me.TabPage3.Controls.Add(Me.stuecklisteexportierenbt)
         Me.TabPage3.Location = New System.Drawing.Point(4, 22)
         Me.TabPage3.Name = "TabPage3"
         Me.TabPage3.Padding = New System.Windows.Forms.Padding(3)
@@ -129,14 +129,14 @@ Partial Class Form1
         Me.ivsteuernbt.Text = "Bauteil schließen"
         Me.ivsteuernbt.UseVisualStyleBackColor = True
         '
-        'Button1
+        'stuecklisteexportierenbt
         '
-        Me.Button1.Location = New System.Drawing.Point(22, 51)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(178, 25)
-        Me.Button1.TabIndex = 1
-        Me.Button1.Text = "Stückliste exportieren"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.stuecklisteexportierenbt.Location = New System.Drawing.Point(22, 51)
+        Me.stuecklisteexportierenbt.Name = "stuecklisteexportierenbt"
+        Me.stuecklisteexportierenbt.Size = New System.Drawing.Size(178, 25)
+        Me.stuecklisteexportierenbt.TabIndex = 1
+        Me.stuecklisteexportierenbt.Text = "Stückliste exportieren"
+        Me.stuecklisteexportierenbt.UseVisualStyleBackColor = True
         '
         'TabPage2
         '
@@ -386,7 +386,7 @@ Partial Class Form1
     Friend WithEvents HilfeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
     Friend WithEvents ivsteuernbt As System.Windows.Forms.Button
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents stuecklisteexportierenbt As System.Windows.Forms.Button
     Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
     Friend WithEvents bt_bemerzeugen As System.Windows.Forms.Button
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox

@@ -3,7 +3,7 @@ Imports inventor
 Public Class Form1
 
     Dim oInventorApp As inventor.Application
-    Dim oIVBoom As inventor.AssemblyDocument
+    Dim oIVAssembly As inventor.AssemblyDocument
     Dim oIVDraw As inventor.DrawingDocument
     Dim oIVPart As inventor.PartDocument
     Dim oIVDoc As inventor.Document
@@ -94,7 +94,7 @@ Public Class Form1
         '--------------------
         'Maßstabsaänderung überprüfen
         Dim Maßstab, DetailMasstab As Double
-        Dim iVez As Inventor.ReferencedFileDescriptor
+        Dim oRefFile As Inventor.ReferencedFileDescriptor
         Dim btextName As String
         'Adresse des verbundeneden Bauteiles
         btextName = ""
@@ -103,8 +103,8 @@ Public Class Form1
 
         ' Only the path of the last referenced file is kept. A drawing that references several
         ' files is therefore scaled from the last one.
-        For Each iVez In oIVDoc.ReferencedFileDescriptors
-            btextName = iVez.FullFileName
+        For Each oRefFile In oIVDoc.ReferencedFileDescriptors
+            btextName = oRefFile.FullFileName
         Next
 
         'Bauteil öffnen
@@ -515,16 +515,16 @@ Public Class Form1
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub stuecklisteexportierenbt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles stuecklisteexportierenbt.Click
 
-        oIVBoom = oInventorApp.ActiveDocument
+        oIVAssembly = oInventorApp.ActiveDocument
 
         Dim oBom As Inventor.BOM
         Dim oStrBom As Inventor.BOMView
         Dim oPartBom As Inventor.BOMView
 
 
-        oBom = oIVBoom.ComponentDefinition.BOM
+        oBom = oIVAssembly.ComponentDefinition.BOM
 
 
         For i = 1 To oBom.BOMViews.Count

@@ -8,7 +8,7 @@ Public Class BomTests
         Environment.CurrentDirectory = Folder
         Try
             Open("baugruppe.iam")
-            Click("Button1")
+            Click("stuecklisteexportierenbt")
             Assert.Equal({"Item" & vbTab & "Part Number" & vbTab & "QTY", "1" & vbTab & "P-100" & vbTab & "2", "2" & vbTab & "U-10" & vbTab & "1",
                           "2.1" & vbTab & "S-20" & vbTab & "4", "2.2" & vbTab & "P-100" & vbTab & "1"},
                          IO.File.ReadAllLines(Path("C:\temp\BOM-StructuredAllLevels.xls")))
