@@ -1,14 +1,14 @@
-Imports inventor
+Imports Inventor
 
 Public Class Form1
 
-    Dim oInventorApp As inventor.Application
-    Dim oIVAssembly As inventor.AssemblyDocument
-    Dim oIVDraw As inventor.DrawingDocument
-    Dim oIVPart As inventor.PartDocument
-    Dim oIVDoc As inventor.Document
+    Dim oInventorApp As Inventor.Application
+    Dim oIVAssembly As Inventor.AssemblyDocument
+    Dim oIVDraw As Inventor.DrawingDocument
+    Dim oIVPart As Inventor.PartDocument
+    Dim oIVDoc As Inventor.Document
 
-    Private WithEvents IVEvent As inventor.ApplicationEvents
+    Private WithEvents IVEvent As Inventor.ApplicationEvents
 
 
     ''' <summary>
@@ -31,7 +31,7 @@ Public Class Form1
     ''' Attaches to the running Inventor. Where GetActiveObject is not implemented (Mono), CreateObject
     ''' makes the class registered under the ProgId instead.
     ''' </summary>
-    Private Function InventorHolen() As inventor.Application
+    Private Function InventorHolen() As Inventor.Application
         Try
             Return System.Runtime.InteropServices.Marshal.GetActiveObject("Inventor.Application")
         Catch ex As NotImplementedException
@@ -151,8 +151,8 @@ Public Class Form1
         'Rückgabewert
         Dim PropWert As String
         'Für Propertie-Objekt, Propertie-Groupen
-        Dim oProp As inventor.Property
-        Dim oPropSet As inventor.PropertySet
+        Dim oProp As Inventor.Property
+        Dim oPropSet As Inventor.PropertySet
         Dim ppgroup As String = ""
 
         'Auflistung der Groupen
