@@ -93,7 +93,7 @@ Public Class Form1
     Private Sub massstabberechnenbt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles massstabberechnenbt.Click
         '--------------------
         'Maßstabsaänderung überprüfen
-        Dim Maßstab, DetailMasstab As Double
+        Dim Maßstab As Double
         Dim oRefFile As Inventor.ReferencedFileDescriptor
         Dim btextName As String
         'Adresse des verbundeneden Bauteiles
@@ -114,9 +114,9 @@ Public Class Form1
         '----------------------
         'Gruppe 1 = Summary, 2 = Document Summary, 3 = Design Tracking, 4 = Custom (User Defined Properties)
         Dim bauteilbreite As String
-        ' Group 4 is the user-defined properties. 1 converts to True, so the value comes back as
-        ' digits with a decimal comma.
-        bauteilbreite = oIVPropread(4, ivparnametb.Text, 1)
+        ' Group 4 is the user-defined properties. True makes the value come back as digits with a
+        ' decimal comma.
+        bauteilbreite = oIVPropread(4, ivparnametb.Text, True)
         oIVDoc.Save()
         oIVDoc.Close()
 
@@ -130,8 +130,7 @@ Public Class Form1
         Maßstab = (CType(bauteilbreite, Double)) / (breiteansichttb.Text)
 
         If massstabrundencb.Checked = True Then
-            DetailMasstab = Math.Floor(Maßstab)
-            Maßstab = CType(DetailMasstab.ToString, Double)
+            Maßstab = Math.Floor(Maßstab)
         End If
 
         Dim text As New ControlTextUpdater(massstabtb)
